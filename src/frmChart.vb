@@ -1,0 +1,3 @@
+Public Class frmChart
+
+End Class

@@ -1,0 +1,61 @@
+' Test helper: the program's windows live on one thread that pumps their messages, as under the
+' program's own start, and each test's steps run there. A dialog that the steps open is handed to
+' the given handler, or closed; its caption is kept in HopThoai.
+Imports System.Reflection
+Imports System.Threading
+
+Module GiaoDien
+    Private ReadOnly Luong As Control = Tao_Luong()
+    Public ReadOnly HopThoai As New List(Of String)
+
+    Private Function Tao_Luong() As Control
+        Dim c As Control = Nothing
+        Dim san As New ManualResetEvent(False)
+        Dim t As New Thread(Sub()
+                                c = New Control()
+                                c.CreateControl()
+                                san.Set()
+                                Application.Run()
+                            End Sub)
+        t.IsBackground = True
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        san.WaitOne()
+        Return c
+    End Function
+
+    Public Sub Chay(ByVal viec As Action, Optional ByVal xuLy As Action(Of Form) = Nothing)
+        Luong.Invoke(Sub()
+                         Dim daXem As New HashSet(Of Form)
+                         Dim dongHo As New System.Windows.Forms.Timer With {.Interval = 50}
+                         AddHandler dongHo.Tick, Sub()
+                                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                                         If f.Modal AndAlso f.Visible AndAlso daXem.Add(f) Then
+                                                             HopThoai.Add(f.Text)
+                                                             If xuLy Is Nothing OrElse f.GetType().Assembly IsNot GetType(frmMain).Assembly Then
+                                                                 f.Close()
+                                                             Else
+                                                                 xuLy(f)
+                                                             End If
+                                                         End If
+                                                     Next
+                                                 End Sub
+                         HopThoai.Clear()
+                         dongHo.Start()
+                         Try
+                             viec()
+                         Finally
+                             dongHo.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Raises a control's event as the user's action does, through its protected On... method.
+    Public Sub Goi(ByVal c As Control, ByVal ten As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(ten, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    Public Function Chinh() As frmMain
+        Return WindowsApplication1.My.MyProject.Forms.frmMain
+    End Function
+End Module
