@@ -67,8 +67,8 @@ Public Class frmMain
         cboMacThep.SelectedIndex = 0
         'Muy default
         SYS_Muy_min = txtMuyMin.Text
-        ' The text is converted to a number using the current culture, and here it is read only
-        ' once, at load. Non-numeric text throws.
+        ' The text is converted to a number using the current culture; Run reads the three boxes
+        ' again as it starts. Non-numeric text throws.
         SYS_Muy_max = txtMuyMax.Text
         SYS_Ao = txtAo.Text
         'Biểu đồ số lớp thép
@@ -137,7 +137,9 @@ Public Class frmMain
         If e.KeyCode = Keys.Enter Then
             Dim nC
             nC = txtFastSelect.Text
-
+            ' Selects the typed name in the column list and adds it as a double-click does.
+            lstSColumn.SelectedIndex = lstSColumn.FindStringExact(nC)
+            lstSColumn_DoubleClick(sender, e)
         End If
     End Sub
 
@@ -161,6 +163,11 @@ Public Class frmMain
         'Check to make sure ready for calculating
         If SYS_MDBFile = "" Then Exit Sub
         If lstDColumn.Items.Count = 0 Then Exit Sub
+
+        'Parameters as typed
+        SYS_Muy_min = txtMuyMin.Text
+        SYS_Muy_max = txtMuyMax.Text
+        SYS_Ao = txtAo.Text
 
         Clear_Data()
 

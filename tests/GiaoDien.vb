@@ -58,4 +58,20 @@ Module GiaoDien
     Public Function Chinh() As frmMain
         Return WindowsApplication1.My.MyProject.Forms.frmMain
     End Function
+
+    ' Opens a model of data\ as OpenFileMDB does once its dialog has given the file.
+    Public Sub Nap(ByVal tep As String)
+        Chinh().Show()
+        SYS_MDBFile = IO.Path.GetFullPath(IO.Path.Combine("data", tep))
+        Lay_He_So_Doi_Don_Vi()
+        Liet_Ke_Ten_Cot()
+        Liet_Ke_Ten_Tang()
+    End Sub
+
+    ' Opens a model, chooses these columns and runs the design.
+    Public Sub Thiet_Ke(ByVal tep As String, ByVal ParamArray cot() As String)
+        Nap(tep)
+        Chinh().lstDColumn.Items.AddRange(cot)
+        Goi(Chinh().butRun, "OnClick", EventArgs.Empty)
+    End Sub
 End Module
