@@ -26,7 +26,6 @@ Public Class frmSectionEditor
     'trwongf hợp nhấn OK
     Private Sub butOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butOK.Click
         Dim I, J
-        Dim mCaseNum As Integer
         ' If no storey name matches the label, J stays 1, so storey 1 is recalculated and the
         ' edited section is not stored in any row.
         J = 1
@@ -37,6 +36,14 @@ Public Class frmSectionEditor
                 Exit For
             End If
         Next
+        Kiem_Tra_Lai(J)
+        Call Show_Data_Grid()
+        Me.Close()      ' exit 
+    End Sub
+    '-------------------------------------------------------------------------------------------------------------------------------------------------------
+    'Tính lại hệ số an toàn mọi trường hợp của tầng J, lấy trường hợp bất lợi nhất
+    Sub Kiem_Tra_Lai(ByVal J As Integer)
+        Dim mCaseNum As Integer
         Dim MinSF As Object = 10000               'biến lưu trữ giá trị nhỏ nhất của hệ số an toàn
         Dim mMinNumber As Object = 1              'biến lưu trữ vị trí bắt đầu mà có hệ số an toàn nhỏ nhất
         mCaseNum = DataMatrix(J, 0).G_CaseNum     'lây tổng số trường hợp đang có trong Code
@@ -54,9 +61,37 @@ Public Class frmSectionEditor
         Next
         ' Column 0 holds the storey's governing result; it must be set before Show_Data_Grid runs.
         DataMatrix(J, 0).B_NL = DataMatrix(J, mMinNumber).B_NL             'tìm vị trí có hệ số an toàn nhỏ nhất và cấp giá trị cho nó
+        DataMatrix(J, 0).C_ColumnName = DataMatrix(J, mMinNumber).C_ColumnName
         DataMatrix(J, 0).E_ComboName = DataMatrix(J, mMinNumber).E_ComboName
+    End Sub
+    '-------------------------------------------------------------------------------------------------------------------------------------------------------
+    'Áp dụng tiết diện và thép đang sửa cho các tầng từ tầng tuTang trở lên; mỗi tầng giữ chiều cao của nó
+    Sub Ap_Dung(ByVal tuTang As Integer)
+        For I As Integer = tuTang To Story_Num
+            If DataMatrix(I, 0).F_InUsed Then
+                DataMatrix(I, 0).A_TD.A_Cx = SYS_TempTD.A_Cx
+                DataMatrix(I, 0).A_TD.B_Cy = SYS_TempTD.B_Cy
+                DataMatrix(I, 0).A_TD.C_nSx = SYS_TempTD.C_nSx
+                DataMatrix(I, 0).A_TD.D_nSy = SYS_TempTD.D_nSy
+                DataMatrix(I, 0).A_TD.E_Fi = SYS_TempTD.E_Fi
+                Kiem_Tra_Lai(I)
+            End If
+        Next
         Call Show_Data_Grid()
-        Me.Close()      ' exit 
+        Me.Close()
+    End Sub
+    'Áp dụng cho tất cả các tầng
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Ap_Dung(1)
+    End Sub
+    'Áp dụng cho các tầng trên
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        For I As Integer = 1 To Story_Num
+            If DataMatrix(I, 0).D_StoryName = lblStoryName.Text Then
+                Ap_Dung(I)
+                Exit For
+            End If
+        Next
     End Sub
     '-------------------------------------------------------------------------------------------------------------------------------------------------------
     'Text box for enter values

@@ -27,6 +27,7 @@ Module GiaoDien
     Public Sub Chay(ByVal viec As Action, Optional ByVal xuLy As Action(Of Form) = Nothing)
         Luong.Invoke(Sub()
                          Dim daXem As New HashSet(Of Form)
+                         Dim loi As Exception = Nothing
                          Dim dongHo As New System.Windows.Forms.Timer With {.Interval = 50}
                          AddHandler dongHo.Tick, Sub()
                                                      For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
@@ -35,7 +36,14 @@ Module GiaoDien
                                                              If xuLy Is Nothing OrElse f.GetType().Assembly IsNot GetType(frmMain).Assembly Then
                                                                  f.Close()
                                                              Else
-                                                                 xuLy(f)
+                                                                 Luong.BeginInvoke(Sub()
+                                                                                       Try
+                                                                                           xuLy(f)
+                                                                                       Catch ex As Exception
+                                                                                           loi = ex
+                                                                                           f.Close()
+                                                                                       End Try
+                                                                                   End Sub)
                                                              End If
                                                          End If
                                                      Next
@@ -44,6 +52,7 @@ Module GiaoDien
                          dongHo.Start()
                          Try
                              viec()
+                             If loi IsNot Nothing Then Throw loi
                          Finally
                              dongHo.Dispose()
                          End Try
@@ -58,6 +67,12 @@ Module GiaoDien
     Public Function Chinh() As frmMain
         Return WindowsApplication1.My.MyProject.Forms.frmMain
     End Function
+
+    ' Types into a box and presses Enter.
+    Public Sub Go(ByVal o As TextBox, ByVal chu As String)
+        o.Text = chu
+        Goi(o, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+    End Sub
 
     ' Opens a model of data\ as OpenFileMDB does once its dialog has given the file.
     Public Sub Nap(ByVal tep As String)
