@@ -2,7 +2,7 @@ Public Class BatDauTests
 
     <Fact>
     Public Sub Start_SetsDefaults_AndWarnsWithoutTemplate()
-        Dim cu = Environment.CurrentDirectory
+        Dim cu = Environment.CurrentDirectory, mau = SYS_Excel_Form
         Chay(Sub()
                  Environment.CurrentDirectory = IO.Path.GetTempPath()
                  Dim f As New frmMain
@@ -19,6 +19,7 @@ Public Class BatDauTests
                  Assert.Equal("0.025", SYS_Ao)
                  f.Close()
              End Sub)
+        SYS_Excel_Form = mau
         Assert.Equal({"Thông báo:"}, HopThoai)
     End Sub
 

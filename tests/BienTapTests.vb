@@ -32,7 +32,7 @@ Public Class BienTapTests
                           anh = CType(f, frmChart).picChart.Image
                           f.Close()
                       End Sub)
-        Assert.Equal({"WindowsApplication1", "WindowsApplication1", "Biểu đồ tương tác"}, HopThoai.Skip(HopThoai.Count - 3))
+        Assert.Equal({"WindowsApplication1", "WindowsApplication1", "Biểu đồ tương tác"}, HopThoai)
         Assert.True(Co_Mau(anh, Color.Blue))
         Assert.True(Co_Mau(anh, Color.Red))
     End Sub

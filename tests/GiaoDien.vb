@@ -21,6 +21,11 @@ Module GiaoDien
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
         san.WaitOne()
+        ' Ends the windows' thread before the runner's process ends, rather than have it cut off.
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                            c.Invoke(New MethodInvoker(AddressOf Application.ExitThread))
+                                                            t.Join()
+                                                        End Sub
         Return c
     End Function
 
