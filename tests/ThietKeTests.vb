@@ -59,14 +59,13 @@ Public Class ThietKeTests
                  Assert.Equal({"STORY1", "STORY2", "STORY3"}, Chinh().cboStory.Items.Cast(Of String))
                  For k = 1 To 3
                      Assert.Equal(6, DataMatrix(k, 0).G_CaseNum)
-                     Dim nhoNhat = 1
+                     Dim sf(6) As Decimal
                      For t = 1 To 6
                          Dim td = DataMatrix(k, 0).A_TD, nl = DataMatrix(k, t).B_NL
                          Tinh_He_So_An_Toan_Theo_Muy(td, nl, SYS_Muy_min)
-                         Dim tdMin = DataMatrix(k, 0).A_TD, nlMin = DataMatrix(k, nhoNhat).B_NL
-                         Tinh_He_So_An_Toan_Theo_Muy(tdMin, nlMin, SYS_Muy_min)
-                         If nl.H_SF < nlMin.H_SF Then nhoNhat = t
+                         sf(t) = nl.H_SF
                      Next
+                     Dim nhoNhat = Enumerable.Range(1, 6).OrderBy(Function(t) sf(t)).First()
                      Assert.Equal(DataMatrix(k, nhoNhat).C_ColumnName & DataMatrix(k, nhoNhat).E_ComboName, DataMatrix(k, 0).C_ColumnName & DataMatrix(k, 0).E_ComboName)
                      Assert.Equal(DataMatrix(k, 0).D_StoryName, Chinh().DataGrid.Item(0, k - 1).Value)
                      Assert.Equal(DataMatrix(k, 0).E_ComboName, Chinh().DataGrid.Item(4, k - 1).Value)
