@@ -3,10 +3,18 @@ Public Class frmSectionEditor
     '--------------------------------------------------------------------------------------------------------------------------------------------------------------
     'Hàm thực hiện cập nhật dữ liệu cho Tiết diện vật liệu
     Sub UpdateTD()
-        ' CDec throws on non-numeric text; only the Enter handlers check Cx and Cy before calling
-        ' here.
-        SYS_TempTD.A_Cx = CDec(txtCx.Text)      'update data
-        SYS_TempTD.B_Cy = CDec(txtCy.Text)
+        ' Cx and Cy are taken, as the Enter handlers check them, only when numeric and above 0;
+        ' otherwise the box shows the last accepted value again.
+        If IsNumeric(txtCx.Text) AndAlso txtCx.Text > 0 Then
+            SYS_TempTD.A_Cx = CDec(txtCx.Text)      'update data
+        Else
+            txtCx.Text = SYS_TempTD.A_Cx
+        End If
+        If IsNumeric(txtCy.Text) AndAlso txtCy.Text > 0 Then
+            SYS_TempTD.B_Cy = CDec(txtCy.Text)
+        Else
+            txtCy.Text = SYS_TempTD.B_Cy
+        End If
         SYS_TempTD.C_nSx = CInt(cboNCx.Text)
         SYS_TempTD.D_nSy = CInt(cboNCy.Text)
         ' Bar diameter is chosen in millimetres and stored in metres like Cx and Cy; 16 becomes
@@ -26,6 +34,7 @@ Public Class frmSectionEditor
     'trwongf hợp nhấn OK
     Private Sub butOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butOK.Click
         Dim I, J
+        UpdateTD()      'Cx, Cy as typed, even without Enter
         ' If no storey name matches the label, J stays 1, so storey 1 is recalculated and the
         ' edited section is not stored in any row.
         J = 1
@@ -67,6 +76,7 @@ Public Class frmSectionEditor
     '-------------------------------------------------------------------------------------------------------------------------------------------------------
     'Áp dụng tiết diện và thép đang sửa cho các tầng từ tầng tuTang trở lên; mỗi tầng giữ chiều cao của nó
     Sub Ap_Dung(ByVal tuTang As Integer)
+        UpdateTD()
         For I As Integer = tuTang To Story_Num
             If DataMatrix(I, 0).F_InUsed Then
                 DataMatrix(I, 0).A_TD.A_Cx = SYS_TempTD.A_Cx

@@ -50,9 +50,12 @@ Public Class BienTapTests
                    f.cboNCx.SelectedItem = "5"
                    Goi(f.cboNCx, "OnDropDownClosed", EventArgs.Empty)
                    thay.Add(RebarNum)
+                   f.txtCy.Text = "x"
+                   Goi(f.cboNCy, "OnDropDownClosed", EventArgs.Empty)
+                   thay.Add(f.txtCy.Text)
                    f.Close()
                End Sub)
-        Assert.Equal({"STORY3", "0.3", "0.3", "3", "3", "22", "0.3", "2", "12"}, thay)
+        Assert.Equal({"STORY3", "0.3", "0.3", "3", "3", "22", "0.3", "2", "12", "0.3"}, thay)
         Assert.Contains("Thông báo:", HopThoai)
     End Sub
 
@@ -62,10 +65,11 @@ Public Class BienTapTests
         Dim sf = Sua(0, Sub(f)
                             truoc = DataMatrix(1, 0).B_NL.H_SF
                             Go(f.txtCx, "0.8")
-                            Go(f.txtCy, "0.8")
+                            f.txtCy.Text = "0.8"
                             Goi(f.butOK, "OnClick", EventArgs.Empty)
                         End Sub, 11)
         Assert.True(sf(0) > Math.Round(truoc, 2))
+        Assert.Equal({0.8D, 0.8D}, {DataMatrix(1, 0).A_TD.A_Cx, DataMatrix(1, 0).A_TD.B_Cy})
         Dim us = Enumerable.Range(1, 6).OrderBy(Function(t) DataMatrix(1, t).B_NL.H_SF).First()
         Assert.Equal({"C2", DataMatrix(1, us).E_ComboName}, {DataMatrix(1, 0).C_ColumnName, DataMatrix(1, 0).E_ComboName})
         Assert.Equal("C2", DataMatrix(1, us).C_ColumnName)
@@ -75,7 +79,7 @@ Public Class BienTapTests
     Public Sub ApplyToAll_SetsEveryStorysSectionButNotItsHeight()
         Dim cy = Sua(2, Sub(f)
                             Go(f.txtCx, "0.5")
-                            Go(f.txtCy, "0.6")
+                            f.txtCy.Text = "0.6"
                             Goi(f.Button1, "OnClick", EventArgs.Empty)
                         End Sub, 3)
         Assert.Equal({0.6D, 0.6D, 0.6D}, cy)
