@@ -177,64 +177,65 @@ Public Class frmMain
         DBConnect.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;data source= " & SYS_MDBFile 'Points DBConnect to access database
         DBConnect.Open() 'Opens the access database
 
-        DBAdapter = New OleDbDataAdapter("Select * from [Column Forces]", DBConnect)
-        DBAdapter.Fill(DBDataSet, "Column Forces") ' Assign table to the dataset
+        Try
+            DBAdapter = New OleDbDataAdapter("Select * from [Column Forces]", DBConnect)
+            DBAdapter.Fill(DBDataSet, "Column Forces") ' Assign table to the dataset
 
-        ' Get data of each column
-        For k = 1 To Story_Num
-            ' Apostrophes are doubled because DataTable.Select filter syntax quotes strings with
-            ' single quotes.
-            s = "Story ='" & DataMatrix(k, 0).D_StoryName.Trim().Replace("'", "''") & "'"
-
-
-            nTable = DBDataSet.Tables("Column Forces")
-            nTHeader = nTable.Select(s)
-
-            nCase = 0
+            ' Get data of each column
+            For k = 1 To Story_Num
+                ' Apostrophes are doubled because DataTable.Select filter syntax quotes strings with
+                ' single quotes.
+                s = "Story ='" & DataMatrix(k, 0).D_StoryName.Trim().Replace("'", "''") & "'"
 
 
-            ' Each row of this story whose Column is selected becomes one case, so nCase counts
-            ' columns times load combinations.
-            For t = 0 To nTHeader.GetUpperBound(0)
+                nTable = DBDataSet.Tables("Column Forces")
+                nTHeader = nTable.Select(s)
 
-                nClmName = nTHeader(t).Item("Column")
-
-                For i = 1 To Column_Num
-                    If nClmName = lstDColumn.Items(i - 1) Then
-                        nCase = nCase + 1
-
-                        DataMatrix(k, nCase).C_ColumnName = nClmName
-                        DataMatrix(k, nCase).E_ComboName = nTHeader(t).Item("Load")
+                nCase = 0
 
 
-                        ' Get normal force n unit
-                        DataMatrix(k, nCase).B_NL.A_N = -nTHeader(t).Item("P") * SYS_Nf
+                ' Each row of this story whose Column is selected becomes one case, so nCase counts
+                ' columns times load combinations.
+                For t = 0 To nTHeader.GetUpperBound(0)
 
-                        ' Axial force is negated above and moments are kept as magnitudes only, so
-                        ' sign information from M2 and M3 does not reach the design.
-                        DataMatrix(k, nCase).B_NL.B_Mx = Math.Abs(nTHeader(t).Item("M2") * SYS_Mf)
-                        DataMatrix(k, nCase).B_NL.C_My = Math.Abs(nTHeader(t).Item("M3") * SYS_Mf)
+                    nClmName = nTHeader(t).Item("Column")
 
-                        DataMatrix(k, nCase).F_InUsed = True
-                        ' Stops at the first matching selected column, so a record is never
-                        ' counted twice.
-                        Exit For
-                    End If
+                    For i = 1 To Column_Num
+                        If nClmName = lstDColumn.Items(i - 1) Then
+                            nCase = nCase + 1
+
+                            DataMatrix(k, nCase).C_ColumnName = nClmName
+                            DataMatrix(k, nCase).E_ComboName = nTHeader(t).Item("Load")
+
+
+                            ' Get normal force n unit
+                            DataMatrix(k, nCase).B_NL.A_N = -nTHeader(t).Item("P") * SYS_Nf
+
+                            ' Axial force is negated above and moments are kept as magnitudes only, so
+                            ' sign information from M2 and M3 does not reach the design.
+                            DataMatrix(k, nCase).B_NL.B_Mx = Math.Abs(nTHeader(t).Item("M2") * SYS_Mf)
+                            DataMatrix(k, nCase).B_NL.C_My = Math.Abs(nTHeader(t).Item("M3") * SYS_Mf)
+
+                            DataMatrix(k, nCase).F_InUsed = True
+                            ' Stops at the first matching selected column, so a record is never
+                            ' counted twice.
+                            Exit For
+                        End If
+                    Next
                 Next
+
+                If nCase = 0 Then
+                    DataMatrix(k, 0).F_InUsed = False
+                Else
+                    DataMatrix(k, 0).F_InUsed = True
+                End If
+                ' G_CaseNum is 0 and F_InUsed is False when no selected column appears in the story;
+                ' later loops skip such stories.
+                DataMatrix(k, 0).G_CaseNum = nCase
             Next
-
-            If nCase = 0 Then
-                DataMatrix(k, 0).F_InUsed = False
-            Else
-                DataMatrix(k, 0).F_InUsed = True
-            End If
-            ' G_CaseNum is 0 and F_InUsed is False when no selected column appears in the story;
-            ' later loops skip such stories.
-            DataMatrix(k, 0).G_CaseNum = nCase
-        Next
-
-
-        DBConnect.Close()
+        Finally
+            DBConnect.Close()
+        End Try
 
         'Lấy thông tin tiết diện cột theo tầng
         For k = 1 To Story_Num
@@ -311,8 +312,8 @@ Public Class frmMain
                     .Items.Add(DataMatrix(i, 0).D_StoryName)
                 End If
             Next
-            ' Needs at least one story in use; with an empty list, setting index 0 throws.
-            .SelectedIndex = 0
+            ' With no story in use the list stays empty and nothing is selected.
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
 

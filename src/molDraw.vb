@@ -5,6 +5,8 @@ Module molDraw
         drawGraphics = Graphics.FromImage(bm)
 
         drawGraphics.DrawLine(drawPen, X1, Y1, X2, Y2)
+        drawPen.Dispose()
+        drawGraphics.Dispose()
     End Sub
 
     Public Sub Add_SNode(ByRef bm As Bitmap, ByVal X As Decimal, ByVal Y As Decimal, ByVal D As Decimal)
@@ -17,6 +19,9 @@ Module molDraw
         ' The bounding box starts half a diameter up and left, so the circle is centred on (X, Y).
         drawGraphics.DrawEllipse(drawPen, X - D / 2, Y - D / 2, D, D)
         drawGraphics.FillEllipse(drawBrush, X - D / 2, Y - D / 2, D, D)
+        drawBrush.Dispose()
+        drawPen.Dispose()
+        drawGraphics.Dispose()
     End Sub
 
     Public Function Doi_M_X(ByVal M)

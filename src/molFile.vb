@@ -36,19 +36,22 @@ Module molFile
         ' work after OpenFileMDB has set it.
         Db_Conn.Open()
 
-        '1. Lay thong tin
-        DB_Adapter = New OleDbDataAdapter("Select * from [Column Connectivity Data]", Db_Conn)
-        DB_Adapter.Fill(DB_DataSet, "Column Connectivity Data")
-        With frmMain
-            .lstDColumn.Items.Clear()
-            .lstSColumn.Items.Clear()
-            ' nRow is 1-based while Rows is 0-based, hence nRow - 1. Only the first field of each
-            ' row, the column name, is listed.
-            For nRow = 1 To DB_DataSet.Tables("Column Connectivity Data").Rows.Count Step 1
-                .lstSColumn.Items.Add(DB_DataSet.Tables("Column Connectivity Data").Rows(nRow - 1)(0))
-            Next
-        End With
-        Db_Conn.Close()
+        Try
+            '1. Lay thong tin
+            DB_Adapter = New OleDbDataAdapter("Select * from [Column Connectivity Data]", Db_Conn)
+            DB_Adapter.Fill(DB_DataSet, "Column Connectivity Data")
+            With frmMain
+                .lstDColumn.Items.Clear()
+                .lstSColumn.Items.Clear()
+                ' nRow is 1-based while Rows is 0-based, hence nRow - 1. Only the first field of each
+                ' row, the column name, is listed.
+                For nRow = 1 To DB_DataSet.Tables("Column Connectivity Data").Rows.Count Step 1
+                    .lstSColumn.Items.Add(DB_DataSet.Tables("Column Connectivity Data").Rows(nRow - 1)(0))
+                Next
+            End With
+        Finally
+            Db_Conn.Close()
+        End Try
 
     End Sub
 
@@ -62,20 +65,22 @@ Module molFile
         Db_Conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;data source= " & SYS_MDBFile
         Db_Conn.Open()
 
-        '2. Lay thong tin
-        DB_Adapter = New OleDbDataAdapter("Select * from [Story Data]", Db_Conn)
-        DB_Adapter.Fill(DB_DataSet, "Story Data")
-        ' Story_Num is one less than the row count, so the loop never reads the last row of the
-        ' table.
-        Story_Num = DB_DataSet.Tables("Story Data").Rows.Count - 1
-        For nRow = 1 To Story_Num Step 1
-            ' Rows are stored in reverse, and slot 0 of the story index stays unused. With 4 rows,
-            ' Story_Num = 3: row 0 goes to story 3, row 2 goes to story 1, and row 3 is skipped.
-            DataMatrix(Story_Num + 1 - nRow, 0).D_StoryName = DB_DataSet.Tables("Story Data").Rows(nRow - 1)(0)
-            DataMatrix(Story_Num + 1 - nRow, 0).A_TD.F_H = DB_DataSet.Tables("Story Data").Rows(nRow - 1)(1) * SYS_Lf
-        Next
-
-        Db_Conn.Close()
+        Try
+            '2. Lay thong tin
+            DB_Adapter = New OleDbDataAdapter("Select * from [Story Data]", Db_Conn)
+            DB_Adapter.Fill(DB_DataSet, "Story Data")
+            ' Story_Num is one less than the row count, so the loop never reads the last row of the
+            ' table.
+            Story_Num = DB_DataSet.Tables("Story Data").Rows.Count - 1
+            For nRow = 1 To Story_Num Step 1
+                ' Rows are stored in reverse, and slot 0 of the story index stays unused. With 4 rows,
+                ' Story_Num = 3: row 0 goes to story 3, row 2 goes to story 1, and row 3 is skipped.
+                DataMatrix(Story_Num + 1 - nRow, 0).D_StoryName = DB_DataSet.Tables("Story Data").Rows(nRow - 1)(0)
+                DataMatrix(Story_Num + 1 - nRow, 0).A_TD.F_H = DB_DataSet.Tables("Story Data").Rows(nRow - 1)(1) * SYS_Lf
+            Next
+        Finally
+            Db_Conn.Close()
+        End Try
     End Sub
 
     Public Sub Lay_He_So_Doi_Don_Vi()
@@ -88,41 +93,43 @@ Module molFile
         Db_Conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;data source= " & SYS_MDBFile
         Db_Conn.Open()
 
-        DB_Adapter = New OleDbDataAdapter("Select * from [Control Parameters]", Db_Conn)
-        DB_Adapter.Fill(DB_DataSet, "Control Parameters")
+        Try
+            DB_Adapter = New OleDbDataAdapter("Select * from [Control Parameters]", Db_Conn)
+            DB_Adapter.Fill(DB_DataSet, "Control Parameters")
 
-        ' The unit name is read from the third field of the first row. An unlisted name matches no
-        ' case, and the factors keep the values they had before.
-        Select Case DB_DataSet.Tables("Control Parameters").Rows(0)(2)
-            Case "KN-m"
-                ' Nf converts force to kN, Lf converts length to m, and Mf = Nf * Lf converts
-                ' moments to kN-m. With "Ton-cm", Nf = 10, Lf = 0.01 and Mf = 0.1.
-                SYS_Nf = 1 : SYS_Lf = 1 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "KN-cm"
-                SYS_Nf = 1 : SYS_Lf = 0.01 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "KN-mm"
-                SYS_Nf = 1 : SYS_Lf = 0.001 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "N-m"
-                SYS_Nf = 0.001 : SYS_Lf = 1 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "N-cm"
-                SYS_Nf = 0.001 : SYS_Lf = 0.01 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "N-mm"
-                SYS_Nf = 0.001 : SYS_Lf = 0.001 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "Ton-m"
-                SYS_Nf = 10 : SYS_Lf = 1 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "Ton-cm"
-                SYS_Nf = 10 : SYS_Lf = 0.01 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "Ton-mm"
-                SYS_Nf = 10 : SYS_Lf = 0.001 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "Kgf-m"
-                SYS_Nf = 0.01 : SYS_Lf = 1 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "Kgf-cm"
-                SYS_Nf = 0.01 : SYS_Lf = 0.01 : SYS_Mf = SYS_Nf * SYS_Lf
-            Case "Kgf-mm"
-                SYS_Nf = 0.01 : SYS_Lf = 0.001 : SYS_Mf = SYS_Nf * SYS_Lf
-        End Select
-
-        Db_Conn.Close()
+            ' The unit name is read from the third field of the first row. An unlisted name matches no
+            ' case, and the factors keep the values they had before.
+            Select Case DB_DataSet.Tables("Control Parameters").Rows(0)(2)
+                Case "KN-m"
+                    ' Nf converts force to kN, Lf converts length to m, and Mf = Nf * Lf converts
+                    ' moments to kN-m. With "Ton-cm", Nf = 10, Lf = 0.01 and Mf = 0.1.
+                    SYS_Nf = 1 : SYS_Lf = 1 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "KN-cm"
+                    SYS_Nf = 1 : SYS_Lf = 0.01 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "KN-mm"
+                    SYS_Nf = 1 : SYS_Lf = 0.001 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "N-m"
+                    SYS_Nf = 0.001 : SYS_Lf = 1 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "N-cm"
+                    SYS_Nf = 0.001 : SYS_Lf = 0.01 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "N-mm"
+                    SYS_Nf = 0.001 : SYS_Lf = 0.001 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "Ton-m"
+                    SYS_Nf = 10 : SYS_Lf = 1 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "Ton-cm"
+                    SYS_Nf = 10 : SYS_Lf = 0.01 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "Ton-mm"
+                    SYS_Nf = 10 : SYS_Lf = 0.001 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "Kgf-m"
+                    SYS_Nf = 0.01 : SYS_Lf = 1 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "Kgf-cm"
+                    SYS_Nf = 0.01 : SYS_Lf = 0.01 : SYS_Mf = SYS_Nf * SYS_Lf
+                Case "Kgf-mm"
+                    SYS_Nf = 0.01 : SYS_Lf = 0.001 : SYS_Mf = SYS_Nf * SYS_Lf
+            End Select
+        Finally
+            Db_Conn.Close()
+        End Try
 
     End Sub
 
@@ -138,27 +145,29 @@ Module molFile
         Db_Conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;data source= " & SYS_MDBFile
         Db_Conn.Open()
 
-        DB_Adapter = New OleDbDataAdapter("Select * from [Frame Section Assignments]", Db_Conn)
-        DB_Adapter.Fill(DB_DataSet, "Frame Section Assignments")
-        DB_Table = DB_DataSet.Tables("Frame Section Assignments")
-        ' Single quotes are doubled so names containing them still parse in the DataTable.Select
-        ' filter. If no row matches, DB_DataRow(0) throws.
-        DB_DataRow = DB_Table.Select("Story = '" & tSoryName.Trim.Replace("'", "''") & "'and Line ='" & tColumnName.Trim.Replace("'", "''") & "'")
-        ' The sixth field of the assignment row holds the section name, which links to the
-        ' properties table.
-        chuoi = "SectionName ='" & DB_DataRow(0)(5).ToString.Replace("'", "''") & "'"
+        Try
+            DB_Adapter = New OleDbDataAdapter("Select * from [Frame Section Assignments]", Db_Conn)
+            DB_Adapter.Fill(DB_DataSet, "Frame Section Assignments")
+            DB_Table = DB_DataSet.Tables("Frame Section Assignments")
+            ' Single quotes are doubled so names containing them still parse in the DataTable.Select
+            ' filter. If no row matches, DB_DataRow(0) throws.
+            DB_DataRow = DB_Table.Select("Story = '" & tSoryName.Trim.Replace("'", "''") & "'and Line ='" & tColumnName.Trim.Replace("'", "''") & "'")
+            ' The sixth field of the assignment row holds the section name, which links to the
+            ' properties table.
+            chuoi = "SectionName ='" & DB_DataRow(0)(5).ToString.Replace("'", "''") & "'"
 
-        DB_Adapter = Nothing
-        DB_Adapter = New OleDbDataAdapter("Select * from [Frame Section Properties]", Db_Conn)
-        DB_Adapter.Fill(DB_DataSet, "Frame Section Properties")
-        DB_Table = DB_DataSet.Tables("Frame Section Properties")
+            DB_Adapter = Nothing
+            DB_Adapter = New OleDbDataAdapter("Select * from [Frame Section Properties]", Db_Conn)
+            DB_Adapter.Fill(DB_DataSet, "Frame Section Properties")
+            DB_Table = DB_DataSet.Tables("Frame Section Properties")
 
-        DB_DataRow = DB_Table.Select(chuoi)
-        ' Fields 6 and 7 of the section row are the two sizes, converted to metres through SYS_Lf.
-        Lay_Tiet_Dien_Cot.A_Cx = DB_DataRow(0)(6) * SYS_Lf
-        Lay_Tiet_Dien_Cot.B_Cy = DB_DataRow(0)(7) * SYS_Lf
-
-        Db_Conn.Close()
+            DB_DataRow = DB_Table.Select(chuoi)
+            ' Fields 6 and 7 of the section row are the two sizes, converted to metres through SYS_Lf.
+            Lay_Tiet_Dien_Cot.A_Cx = DB_DataRow(0)(6) * SYS_Lf
+            Lay_Tiet_Dien_Cot.B_Cy = DB_DataRow(0)(7) * SYS_Lf
+        Finally
+            Db_Conn.Close()
+        End Try
     End Function
 
     Public Sub Export(ByVal StoryID)
