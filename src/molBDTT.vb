@@ -80,7 +80,7 @@ Module molBDTT
                 ' Bar stress from the relative depth, with tension positive, clipped to plus or
                 ' minus SYS_Rs. A ratio equal to SYS_W gives zero stress. With SYS_W below 1.1,
                 ' smaller ratios give tension.
-                Rebar_Mx = 400000 * (SYS_W / Si_Theo_Chenh_Lech_Bien_Do - 1) / (1 - (SYS_W / 1.1))
+                Rebar_Mx = SYS_Rsu * (SYS_W / Si_Theo_Chenh_Lech_Bien_Do - 1) / (1 - (SYS_W / 1.1))
                 If Rebar_Mx > SYS_Rs Then Rebar_Mx = SYS_Rs
                 If Rebar_Mx < -SYS_Rs Then Rebar_Mx = -SYS_Rs
                 ' Tension lowers the axial capacity, so the stress is subtracted.
@@ -113,7 +113,7 @@ Module molBDTT
             For xi = 1 To RebarNum
                 y_Rebar = Cy / 2 - Rebar_List(xi).C_Y
                 Si_Theo_Chenh_Lech_Bien_Do = (y_xi / y_Rebar)
-                Rebar_Mx = 400000 * (SYS_W / Si_Theo_Chenh_Lech_Bien_Do - 1) / (1 - (SYS_W / 1.1))
+                Rebar_Mx = SYS_Rsu * (SYS_W / Si_Theo_Chenh_Lech_Bien_Do - 1) / (1 - (SYS_W / 1.1))
                 If Rebar_Mx > SYS_Rs Then Rebar_Mx = SYS_Rs
                 If Rebar_Mx < -SYS_Rs Then Rebar_Mx = -SYS_Rs
                 tong_N = tong_N - Rebar_Mx * Rebar_F
@@ -203,7 +203,7 @@ Module molBDTT
                 ' so L0 over it is the bar's relative compression depth.
                 alpha0 = Math.Abs(Alpha * Rebar_List(Rebar_i).B_X - Rebar_List(Rebar_i).C_Y + x2) / (Alpha ^ 2 + 1) ^ 0.5
                 Si_Theo_Chenh_Lech_Bien_Do = L0 / alpha0
-                Rebar_Mx = 400000 * (SYS_W / Si_Theo_Chenh_Lech_Bien_Do - 1) / (1 - (SYS_W / 1.1))
+                Rebar_Mx = SYS_Rsu * (SYS_W / Si_Theo_Chenh_Lech_Bien_Do - 1) / (1 - (SYS_W / 1.1))
                 If Rebar_Mx > SYS_Rs Then Rebar_Mx = SYS_Rs
                 If Rebar_Mx < -SYS_Rs Then Rebar_Mx = -SYS_Rs
                 Rebar_N3 = Rebar_N3 - Rebar_Mx * Rebar_F
@@ -282,7 +282,7 @@ Module molBDTT
             For Rebar_i = 1 To RebarNum
                 alpha_j = Math.Abs(Alpha * Rebar_List(Rebar_i).B_X - Rebar_List(Rebar_i).C_Y + x2) / (Alpha ^ 2 + 1) ^ 0.5
                 Si_Theo_Chenh_Lech_Bien_Do = L0 / alpha_j
-                Rebar_Mx = 400000 * (SYS_W / Si_Theo_Chenh_Lech_Bien_Do - 1) / (1 - (SYS_W / 1.1))
+                Rebar_Mx = SYS_Rsu * (SYS_W / Si_Theo_Chenh_Lech_Bien_Do - 1) / (1 - (SYS_W / 1.1))
                 If Rebar_Mx > SYS_Rs Then Rebar_Mx = SYS_Rs
                 If Rebar_Mx < -SYS_Rs Then Rebar_Mx = -SYS_Rs
                 Rebar_N3 = Rebar_N3 - Rebar_Mx * Rebar_F
