@@ -39,8 +39,8 @@ Partial Class frmSectionEditor
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.butOK = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.butApDungTatCa = New System.Windows.Forms.Button()
+        Me.butApDungTangTren = New System.Windows.Forms.Button()
         Me.picSectionGround.SuspendLayout()
         CType(Me.picSection, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox1.SuspendLayout()
@@ -212,31 +212,31 @@ Partial Class frmSectionEditor
         Me.butOK.Text = "OK"
         Me.butOK.UseVisualStyleBackColor = True
         '
-        'Button1
+        'butApDungTatCa
         '
-        Me.Button1.Location = New System.Drawing.Point(6, 479)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(290, 30)
-        Me.Button1.TabIndex = 16
-        Me.Button1.Text = "Áp dụng cho tất cả các tầng"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.butApDungTatCa.Location = New System.Drawing.Point(6, 479)
+        Me.butApDungTatCa.Name = "butApDungTatCa"
+        Me.butApDungTatCa.Size = New System.Drawing.Size(290, 30)
+        Me.butApDungTatCa.TabIndex = 16
+        Me.butApDungTatCa.Text = "Áp dụng cho tất cả các tầng"
+        Me.butApDungTatCa.UseVisualStyleBackColor = True
         '
-        'Button2
+        'butApDungTangTren
         '
-        Me.Button2.Location = New System.Drawing.Point(6, 512)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(290, 30)
-        Me.Button2.TabIndex = 17
-        Me.Button2.Text = "Áp dụng cho các tầng trên"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.butApDungTangTren.Location = New System.Drawing.Point(6, 512)
+        Me.butApDungTangTren.Name = "butApDungTangTren"
+        Me.butApDungTangTren.Size = New System.Drawing.Size(290, 30)
+        Me.butApDungTangTren.TabIndex = 17
+        Me.butApDungTangTren.Text = "Áp dụng cho các tầng trên"
+        Me.butApDungTangTren.UseVisualStyleBackColor = True
         '
         'frmSectionEditor
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 16.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(301, 547)
-        Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.butApDungTangTren)
+        Me.Controls.Add(Me.butApDungTatCa)
         Me.Controls.Add(Me.butOK)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.GroupBox1)
@@ -275,7 +275,7 @@ Partial Class frmSectionEditor
     Friend WithEvents cboNCy As System.Windows.Forms.ComboBox
     Friend WithEvents cboNCx As System.Windows.Forms.ComboBox
     Friend WithEvents butOK As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents butApDungTatCa As System.Windows.Forms.Button
+    Friend WithEvents butApDungTangTren As System.Windows.Forms.Button
 
 End Class

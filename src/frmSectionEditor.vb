@@ -91,11 +91,11 @@ Public Class frmSectionEditor
         Me.Close()
     End Sub
     'Áp dụng cho tất cả các tầng
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub butApDungTatCa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butApDungTatCa.Click
         Ap_Dung(1)
     End Sub
     'Áp dụng cho các tầng trên
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub butApDungTangTren_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butApDungTangTren.Click
         For I As Integer = 1 To Story_Num
             If DataMatrix(I, 0).D_StoryName = lblStoryName.Text Then
                 Ap_Dung(I)

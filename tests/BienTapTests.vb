@@ -80,7 +80,7 @@ Public Class BienTapTests
         Dim cy = Sua(2, Sub(f)
                             Go(f.txtCx, "0.5")
                             f.txtCy.Text = "0.6"
-                            Goi(f.Button1, "OnClick", EventArgs.Empty)
+                            Goi(f.butApDungTatCa, "OnClick", EventArgs.Empty)
                         End Sub, 3)
         Assert.Equal({0.6D, 0.6D, 0.6D}, cy)
         For k = 1 To 3
@@ -93,7 +93,7 @@ Public Class BienTapTests
     Public Sub ApplyAbove_LeavesLowerStoriesAsTheyWere()
         Dim cx = Sua(1, Sub(f)
                             Go(f.txtCx, "0.5")
-                            Goi(f.Button2, "OnClick", EventArgs.Empty)
+                            Goi(f.butApDungTangTren, "OnClick", EventArgs.Empty)
                         End Sub, 2)
         Assert.Equal({0.4D, 0.5D, 0.5D}, cx)
         Assert.Equal({0.4D, 0.5D, 0.5D}, {DataMatrix(1, 0).A_TD.A_Cx, DataMatrix(2, 0).A_TD.A_Cx, DataMatrix(3, 0).A_TD.A_Cx})
