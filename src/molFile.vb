@@ -133,7 +133,7 @@ Module molFile
 
     End Sub
 
-    Public Function Lay_Tiet_Dien_Cot(ByVal tSoryName As String, ByVal tColumnName As String) As Tiet_Dien_Info
+    Public Function Lay_Tiet_Dien_Cot(ByVal tStoryName As String, ByVal tColumnName As String) As Tiet_Dien_Info
         'Bien
         Dim Db_Conn As New OleDbConnection
         Dim DB_Adapter As New OleDbDataAdapter
@@ -151,7 +151,7 @@ Module molFile
             DB_Table = DB_DataSet.Tables("Frame Section Assignments")
             ' Single quotes are doubled so names containing them still parse in the DataTable.Select
             ' filter. If no row matches, DB_DataRow(0) throws.
-            DB_DataRow = DB_Table.Select("Story = '" & tSoryName.Trim.Replace("'", "''") & "'and Line ='" & tColumnName.Trim.Replace("'", "''") & "'")
+            DB_DataRow = DB_Table.Select("Story = '" & tStoryName.Trim.Replace("'", "''") & "'and Line ='" & tColumnName.Trim.Replace("'", "''") & "'")
             ' The sixth field of the assignment row holds the section name, which links to the
             ' properties table.
             chuoi = "SectionName ='" & DB_DataRow(0)(5).ToString.Replace("'", "''") & "'"
@@ -198,32 +198,28 @@ Module molFile
         'Nhap vat lieu
         ExcelWS.Cells(7, 6) = SYS_CapBeTong
         ExcelWS.Cells(9, 6) = SYS_MacThep
-        Dim iStory, jProfile As Integer
-        iStory = StoryID : jProfile = 0
-        ExcelWS.Cells(12, 11) = DataMatrix(iStory, jProfile).A_TD.A_Cx
-        ExcelWS.Cells(13, 11) = DataMatrix(iStory, jProfile).A_TD.B_Cy
+        ExcelWS.Cells(12, 11) = DataMatrix(StoryID, 0).A_TD.A_Cx
+        ExcelWS.Cells(13, 11) = DataMatrix(StoryID, 0).A_TD.B_Cy
         ExcelWS.Cells(14, 11) = SYS_Ao
         'Bo tri thep
-        ExcelWS.Cells(16, 11) = DataMatrix(iStory, jProfile).A_TD.C_nSx
-        ExcelWS.Cells(17, 11) = DataMatrix(iStory, jProfile).A_TD.D_nSy
-        ExcelWS.Cells(18, 11) = DataMatrix(iStory, jProfile).A_TD.E_Fi * 1000
+        ExcelWS.Cells(16, 11) = DataMatrix(StoryID, 0).A_TD.C_nSx
+        ExcelWS.Cells(17, 11) = DataMatrix(StoryID, 0).A_TD.D_nSy
+        ExcelWS.Cells(18, 11) = DataMatrix(StoryID, 0).A_TD.E_Fi * 1000
 
         '1.3 Buoc 1
-        ExcelWS.Cells(23, 2) = DataMatrix(iStory, jProfile).C_ColumnName
-        ExcelWS.Cells(23, 4) = DataMatrix(iStory, jProfile).A_TD.F_H
-        ExcelWS.Cells(23, 6) = DataMatrix(iStory, jProfile).E_ComboName
-        ExcelWS.Cells(23, 8) = DataMatrix(iStory, jProfile).B_NL.A_N
-        ExcelWS.Cells(23, 10) = DataMatrix(iStory, jProfile).B_NL.B_Mx
-        ExcelWS.Cells(23, 12) = DataMatrix(iStory, jProfile).B_NL.C_My
+        ExcelWS.Cells(23, 2) = DataMatrix(StoryID, 0).C_ColumnName
+        ExcelWS.Cells(23, 4) = DataMatrix(StoryID, 0).A_TD.F_H
+        ExcelWS.Cells(23, 6) = DataMatrix(StoryID, 0).E_ComboName
+        ExcelWS.Cells(23, 8) = DataMatrix(StoryID, 0).B_NL.A_N
+        ExcelWS.Cells(23, 10) = DataMatrix(StoryID, 0).B_NL.B_Mx
+        ExcelWS.Cells(23, 12) = DataMatrix(StoryID, 0).B_NL.C_My
 
         'Load data ======
         Dim iTop As Integer
-        Dim iIndex As Integer
         frmMain.ProgressBar1.Maximum = DataMatrix(StoryID, 0).G_CaseNum
         frmMain.ProgressBar1.Minimum = 0
         frmMain.lblStatus.Text = "Exporting... : " & DataMatrix(StoryID, 0).D_StoryName.Trim
         For iTop = 1 To DataMatrix(StoryID, 0).G_CaseNum
-            iIndex = StoryID : iStt = iTop
             ' Case rows start at sheet row 63, so case 1 lands on row 63.
             ExcelWS.Cells(62 + iTop, 2) = iTop
             ExcelWS.Cells(62 + iTop, 4) = DataMatrix(StoryID, iTop).C_ColumnName
@@ -234,10 +230,10 @@ Module molFile
             ' Bars around the perimeter, with each corner counted once: nSx = 3, nSy = 4 gives 6 +
             ' 8 - 4 = 10. Str puts a leading space before positive numbers, which Trim removes,
             ' giving text such as "10f20".
-            ExcelWS.Cells(62 + iTop, 14) = Str(2 * DataMatrix(iIndex, iStt).A_TD.C_nSx + 2 * DataMatrix(iIndex, iStt).A_TD.D_nSy - 4).Trim & "f" & Str(Int(DataMatrix(iIndex, iStt).A_TD.E_Fi * 1000)).Trim
+            ExcelWS.Cells(62 + iTop, 14) = Str(2 * DataMatrix(StoryID, iTop).A_TD.C_nSx + 2 * DataMatrix(StoryID, iTop).A_TD.D_nSy - 4).Trim & "f" & Str(Int(DataMatrix(StoryID, iTop).A_TD.E_Fi * 1000)).Trim
             ' This is n * PI * d^2 / 4 with d = E_Fi * 1000. For 10 bars with d = 20 it gives
             ' 3141.6.
-            ExcelWS.Cells(62 + iTop, 16) = (2 * DataMatrix(iIndex, iStt).A_TD.C_nSx + 2 * DataMatrix(iIndex, iStt).A_TD.D_nSy - 4) * PI * ((DataMatrix(iIndex, iStt).A_TD.E_Fi * 1000) ^ 2) / 4
+            ExcelWS.Cells(62 + iTop, 16) = (2 * DataMatrix(StoryID, iTop).A_TD.C_nSx + 2 * DataMatrix(StoryID, iTop).A_TD.D_nSy - 4) * PI * ((DataMatrix(StoryID, iTop).A_TD.E_Fi * 1000) ^ 2) / 4
             ExcelWS.Cells(62 + iTop, 18) = DataMatrix(StoryID, iTop).B_NL.H_SF
 
             'Set the progress bar's value to the loop counter's value.
