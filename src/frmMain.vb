@@ -428,10 +428,10 @@ Public Class frmMain
     End Sub
 
     Private Sub butVeBDTT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butVeBDTT.Click
-        Dim [Cstr] As String = cboStory.Text
+        Dim cstory As String = cboStory.Text
 
         For i = 1 To Story_Num
-            If DataMatrix(i, 0).D_StoryName = [Cstr] Then
+            If DataMatrix(i, 0).D_StoryName = cstory Then
                 Draw_BDTT(DataMatrix(i, 0).A_TD, DataMatrix(i, 0).B_NL)
                 Exit For
             End If

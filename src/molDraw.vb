@@ -57,20 +57,20 @@ Module molDraw
         Dim objBitmap As Bitmap = New Bitmap(pW, pH)
 
         Dim i As Integer
-        Dim Sig_A, Sig_B, NhanBenA, NhanBenB, Sig_C
+        Dim Mx_toi_han, My_toi_han, X1, Y1, M_
         Dim N1, N2, M1, M2
-        Dim Ox, Oy
+        Dim X2, Y2
 
         Call Tinh_He_So_Uon_Doc(TD, NL)
 
         N2 = NL.A_N
-        Sig_A = N2 * NL.D_EtaX * NL.E_EoX
-        Sig_B = N2 * NL.F_EtaY * NL.G_EoY
+        Mx_toi_han = N2 * NL.D_EtaX * NL.E_EoX
+        My_toi_han = N2 * NL.F_EtaY * NL.G_EoY
         ' The load's moment is the resultant of its X and Y components.
-        Sig_C = (Sig_A ^ 2 + Sig_B ^ 2) ^ 0.5
+        M_ = (Mx_toi_han ^ 2 + My_toi_han ^ 2) ^ 0.5
 
         ' The load direction is passed in degrees.
-        Call Tinh_BDTT(TD, Math.Atan2(Sig_A, Sig_B) * 180 / Math.PI)
+        Call Tinh_BDTT(TD, Math.Atan2(Mx_toi_han, My_toi_han) * 180 / Math.PI)
 
         Call MsgBox(TD.F_H)
         Call MsgBox(NL.D_EtaX)
@@ -95,34 +95,34 @@ Module molDraw
         For i = 0 To SYS_BDTT_Num - 1
             N1 = BDTT(i).A_N
             M1 = (BDTT(i).B_Mx ^ 2 + BDTT(i).C_My ^ 2) ^ 0.5
-            NhanBenA = Doi_M_X(M1)
-            NhanBenB = Doi_N_Y(N1)
+            X1 = Doi_M_X(M1)
+            Y1 = Doi_N_Y(N1)
             N1 = BDTT(i + 1).A_N
             M1 = (BDTT(i + 1).B_Mx ^ 2 + BDTT(i + 1).C_My ^ 2) ^ 0.5
             ' A segment is drawn only when its end point has N >= 0.
             If N1 < 0 Then
             Else
-                Ox = Doi_M_X(M1)
-                Oy = Doi_N_Y(N1)
+                X2 = Doi_M_X(M1)
+                Y2 = Doi_N_Y(N1)
 
-                Call Add_Line(objBitmap, NhanBenA, NhanBenB, Ox, Oy, Color.Blue, 2)
+                Call Add_Line(objBitmap, X1, Y1, X2, Y2, Color.Blue, 2)
 
             End If
 
         Next
 
-        NhanBenA = Doi_M_X(Sig_C)
-        NhanBenB = Doi_N_Y(N2)
+        X1 = Doi_M_X(M_)
+        Y1 = Doi_N_Y(N2)
         ' The load point is marked as a 10 px red cross.
-        Call Add_Line(objBitmap, NhanBenA - 5, NhanBenB, NhanBenA + 5, NhanBenB, Color.Red, 4)
-        Call Add_Line(objBitmap, NhanBenA, NhanBenB - 5, NhanBenA, NhanBenB + 5, Color.Red, 4)
+        Call Add_Line(objBitmap, X1 - 5, Y1, X1 + 5, Y1, Color.Red, 4)
+        Call Add_Line(objBitmap, X1, Y1 - 5, X1, Y1 + 5, Color.Red, 4)
 
         ' He toa do Oxy
         M1 = Doi_M_X(0)
         N1 = Doi_N_Y(0)
         ' This line runs from the origin through the load point, extended to 20 times its
         ' coordinates.
-        M2 = Doi_M_X(Sig_C * 20)
+        M2 = Doi_M_X(M_ * 20)
         N2 = Doi_N_Y(N2 * 20)
         Call Add_Line(objBitmap, M1, N1, M2, N2, Color.Brown, 1)
 
