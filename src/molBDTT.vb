@@ -298,15 +298,15 @@ Module molBDTT
         DoLechTam_eo = NL.B_Mx / Math.Abs(NL.A_N)
         ' Accidental eccentricity is the larger of effective length 0.7 * F_H over 600 and depth
         ' over 30. Example: F_H = 3.6 and B_Cy = 0.3 give 0.0042 and 0.01, so Ha = 0.01.
-        Ha = Math.Max(0.7 * CDbl(TD.F_H) / 600, CDbl(TD.B_Cy / 30))
+        Ha = Math.Max(0.7 * TD.F_H / 600, TD.B_Cy / 30)
         Eo_Max = Math.Max(DoLechTam_eo, Ha)
         ' Example: Eo_Max = B_Cy gives (0.2 + 1.05) / 2.5 = 0.5, and Eo_Max = 0 gives 1.05.
-        E = (0.2 * Eo_Max + 1.05 * CDbl(TD.B_Cy)) / (1.5 * Eo_Max + TD.B_Cy)
-        I2 = CDbl(TD.A_Cx) * TD.B_Cy ^ 3 / 12
-        N_cr = 2.5 * E * SYS_Eb * I2 / (0.7 * CDbl(TD.F_H)) ^ 2
+        E = (0.2 * Eo_Max + 1.05 * TD.B_Cy) / (1.5 * Eo_Max + TD.B_Cy)
+        I2 = TD.A_Cx * TD.B_Cy ^ 3 / 12
+        N_cr = 2.5 * E * SYS_Eb * I2 / (0.7 * TD.F_H) ^ 2
         ' Slenderness below 8 skips magnification; 3.6 * 0.7 / 0.3 = 8.4 would magnify. Eta grows
         ' without bound as A_N nears N_cr.
-        If (CDbl(TD.F_H)) * 0.7 / TD.B_Cy < 8 Then
+        If TD.F_H * 0.7 / TD.B_Cy < 8 Then
             NL.D_EtaX = 1
         Else
             NL.D_EtaX = 1 / (1 - NL.A_N / N_cr)
@@ -315,12 +315,12 @@ Module molBDTT
 
         'Y
         DoLechTam_eo = NL.C_My / Math.Abs(NL.A_N)
-        Ha = Math.Max(0.7 * CDbl(TD.F_H) / 600, CDbl(TD.A_Cx / 30))
+        Ha = Math.Max(0.7 * TD.F_H / 600, TD.A_Cx / 30)
         Eo_Max = Math.Max(DoLechTam_eo, Ha)
-        E = (0.2 * Eo_Max + 1.05 * CDbl(TD.A_Cx)) / (1.5 * Eo_Max + TD.A_Cx)
-        I2 = CDbl(TD.B_Cy) * TD.A_Cx ^ 3 / 12
-        N_cr = 2.5 * E * SYS_Eb * I2 / (0.7 * CDbl(TD.F_H)) ^ 2
-        If (CDbl(TD.F_H)) * 0.7 / TD.A_Cx < 8 Then
+        E = (0.2 * Eo_Max + 1.05 * TD.A_Cx) / (1.5 * Eo_Max + TD.A_Cx)
+        I2 = TD.B_Cy * TD.A_Cx ^ 3 / 12
+        N_cr = 2.5 * E * SYS_Eb * I2 / (0.7 * TD.F_H) ^ 2
+        If TD.F_H * 0.7 / TD.A_Cx < 8 Then
             NL.F_EtaY = 1
         Else
             NL.F_EtaY = 1 / (1 - NL.A_N / N_cr)
